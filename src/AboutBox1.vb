@@ -1,0 +1,30 @@
+Public NotInheritable Class AboutBox1
+
+    Private Sub AboutBox1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.Icon = Main.ico
+        ' Set the title of the form.
+        Dim applicationTitle As String
+        If My.Application.Info.Title <> "" Then
+            applicationTitle = My.Application.Info.Title
+        Else
+            ' An empty Title falls back to the assembly name without its extension, so the caption
+            ' never reads just "About ".
+            applicationTitle = System.IO.Path.GetFileNameWithoutExtension(My.Application.Info.AssemblyName)
+        End If
+        Me.Text = String.Format("About {0}", applicationTitle)
+        ' Initialize all of the text displayed on the About Box.
+        Me.LabelProductName.Text = My.Application.Info.ProductName
+        Me.LabelVersion.Text = String.Format("Version {0}", My.Application.Info.Version.ToString)
+        Me.LabelCopyright.Text = My.Application.Info.Copyright
+        Me.LabelCompanyName.Text = My.Application.Info.CompanyName
+        Me.TextBoxDescription.Text = My.Application.Info.Description
+    End Sub
+
+    ''' <summary>
+    ''' Escape also lands here, because OKButton is the form's CancelButton.
+    ''' </summary>
+    Private Sub OKButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKButton.Click
+        Me.Close()
+    End Sub
+
+End Class
