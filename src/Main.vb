@@ -58,7 +58,7 @@ Public Class Main
         con.ConnectionString = "Data Source=" & sPath & "\vault.db;"
         con.Open()
         Dim cmd As Data.SQLite.SQLiteCommand = con.CreateCommand
-        cmd.CommandText = "CREATE TABLE IF NOT EXISTS entries (entry TEXT PRIMARY KEY, user TEXT, pass TEXT);" & _
+        cmd.CommandText = "CREATE TABLE IF NOT EXISTS entries (entry TEXT, user TEXT, pass TEXT);" & _
             "CREATE TABLE IF NOT EXISTS root (pass TEXT)"
         cmd.ExecuteNonQuery()
         cmd.Dispose()
