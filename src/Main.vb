@@ -39,7 +39,7 @@ Public Class Main
         FillEntries()
     End Sub
 
-    Friend Sub FillEntries()
+    Private Sub FillEntries()
         Dim con As Data.SQLite.SQLiteConnection = OpenVault()
         Dim cmd As Data.SQLite.SQLiteCommand = con.CreateCommand
         cmd.CommandText = "SELECT entry, user, pass FROM entries"
