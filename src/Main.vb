@@ -1,6 +1,12 @@
 Public Class Main
 
-    Public ico As Icon
+    ' The program's icon, which the dialogs take as theirs.
+    Public ReadOnly Property ico() As Icon
+        Get
+            Return Me.Icon
+        End Get
+    End Property
+
     ' The folder of vault.db.
     Public sPath As String = Application.StartupPath
 
@@ -13,7 +19,6 @@ Public Class Main
     Public keySize As Integer = 256
 
     Private Sub Main_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ico = Me.Icon
         If GetRootPass() = "" Then
             ' A new vault: the root pass is chosen once; without one the program ends.
             Dim rootPass As String = InputBox("Choose the root pass of the new vault.", "PasswordKeeper")
