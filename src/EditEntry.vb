@@ -11,19 +11,19 @@ Public Class EditEntry
     End Sub
 
     Private Sub Save_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Save.Click
-        Dim con As New Data.SQLite.SQLiteConnection
-        con.ConnectionString = "Data Source=" & Main.sPath & "\vault.db;"
-        con.Open()
-        Dim cmd As Data.SQLite.SQLiteCommand = con.CreateCommand
+        Using con As New Data.SQLite.SQLiteConnection
+            con.ConnectionString = "Data Source=" & Main.sPath & "\vault.db;"
+            con.Open()
+            Using cmd As Data.SQLite.SQLiteCommand = con.CreateCommand
 
-        cmd.CommandText = "UPDATE entries SET user = @user, pass = @pass WHERE entry = @entry"
-        cmd.Parameters.AddWithValue("@user", UserEdit.Text)
-        ' Only the stored password is encrypted; the list keeps it as plain text.
-        cmd.Parameters.AddWithValue("@pass", Main.Encrypt(PassEdit.Text, Main.passPhrase, Main.saltValue, Main.hashAlgorithm, Main.passwordIterations, Main.initVector, Main.keySize))
-        cmd.Parameters.AddWithValue("@entry", AppEdit.Text)
-        cmd.ExecuteNonQuery()
-        cmd.Dispose()
-        con.Close()
+                cmd.CommandText = "UPDATE entries SET user = @user, pass = @pass WHERE entry = @entry"
+                cmd.Parameters.AddWithValue("@user", UserEdit.Text)
+                ' Only the stored password is encrypted; the list keeps it as plain text.
+                cmd.Parameters.AddWithValue("@pass", Main.Encrypt(PassEdit.Text, Main.passPhrase, Main.saltValue, Main.hashAlgorithm, Main.passwordIterations, Main.initVector, Main.keySize))
+                cmd.Parameters.AddWithValue("@entry", AppEdit.Text)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
 
         ' List column 1 is the user and column 2 the password, as read on load.
         Main.Entries.SelectedItems.Item(0).SubItems(1).Text = UserEdit.Text

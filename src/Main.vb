@@ -26,13 +26,11 @@ Public Class Main
                 Me.Close()
                 Return
             End If
-            Dim con As Data.SQLite.SQLiteConnection = OpenVault()
-            Dim cmd As Data.SQLite.SQLiteCommand = con.CreateCommand
-            cmd.CommandText = "INSERT INTO root (pass) VALUES (@pass)"
-            cmd.Parameters.AddWithValue("@pass", Encrypt(rootPass, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize))
-            cmd.ExecuteNonQuery()
-            cmd.Dispose()
-            con.Close()
+            Using con As Data.SQLite.SQLiteConnection = OpenVault(), cmd As Data.SQLite.SQLiteCommand = con.CreateCommand
+                cmd.CommandText = "INSERT INTO root (pass) VALUES (@pass)"
+                cmd.Parameters.AddWithValue("@pass", Encrypt(rootPass, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize))
+                cmd.ExecuteNonQuery()
+            End Using
         Else
             ' However the login closes, the vault window stays only with the right pass.
             LoginForm1.ShowDialog()
@@ -45,16 +43,14 @@ Public Class Main
     End Sub
 
     Private Sub FillEntries()
-        Dim con As Data.SQLite.SQLiteConnection = OpenVault()
-        Dim cmd As Data.SQLite.SQLiteCommand = con.CreateCommand
-        cmd.CommandText = "SELECT entry, user, pass FROM entries"
-        Dim reader As Data.SQLite.SQLiteDataReader = cmd.ExecuteReader()
-        While reader.Read()
-            Entries.Items.Add(New ListViewItem(New String() {reader("entry"), reader("user"), Decrypt(reader("pass"), passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)}))
-        End While
-        reader.Close()
-        cmd.Dispose()
-        con.Close()
+        Using con As Data.SQLite.SQLiteConnection = OpenVault(), cmd As Data.SQLite.SQLiteCommand = con.CreateCommand
+            cmd.CommandText = "SELECT entry, user, pass FROM entries"
+            Using reader As Data.SQLite.SQLiteDataReader = cmd.ExecuteReader()
+                While reader.Read()
+                    Entries.Items.Add(New ListViewItem(New String() {reader("entry"), reader("user"), Decrypt(reader("pass"), passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)}))
+                End While
+            End Using
+        End Using
     End Sub
 
     ' Opens vault.db as EditEntry does, and makes its tables when it is new.
@@ -62,22 +58,26 @@ Public Class Main
         Dim con As New Data.SQLite.SQLiteConnection
         con.ConnectionString = "Data Source=" & sPath & "\vault.db;"
         con.Open()
-        Dim cmd As Data.SQLite.SQLiteCommand = con.CreateCommand
-        cmd.CommandText = "CREATE TABLE IF NOT EXISTS entries (entry TEXT, user TEXT, pass TEXT);" & _
-            "CREATE TABLE IF NOT EXISTS root (pass TEXT)"
-        cmd.ExecuteNonQuery()
-        cmd.Dispose()
+        Using cmd As Data.SQLite.SQLiteCommand = con.CreateCommand
+            cmd.CommandText = "CREATE TABLE IF NOT EXISTS entries (entry TEXT, user TEXT, pass TEXT);" & _
+                "CREATE TABLE IF NOT EXISTS root (pass TEXT)"
+            Try
+                cmd.ExecuteNonQuery()
+            Catch
+                con.Close()
+                Throw
+            End Try
+        End Using
         Return con
     End Function
 
     ' The root pass kept in the vault, or "" when the vault holds none.
     Public Function GetRootPass() As String
-        Dim con As Data.SQLite.SQLiteConnection = OpenVault()
-        Dim cmd As Data.SQLite.SQLiteCommand = con.CreateCommand
-        cmd.CommandText = "SELECT pass FROM root"
-        Dim pass As Object = cmd.ExecuteScalar()
-        cmd.Dispose()
-        con.Close()
+        Dim pass As Object
+        Using con As Data.SQLite.SQLiteConnection = OpenVault(), cmd As Data.SQLite.SQLiteCommand = con.CreateCommand
+            cmd.CommandText = "SELECT pass FROM root"
+            pass = cmd.ExecuteScalar()
+        End Using
         If pass Is Nothing Then Return ""
         Return Decrypt(pass, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize)
     End Function
@@ -104,22 +104,20 @@ Public Class Main
     End Function
 
     Private Sub AddButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddButton.Click
-        Dim con As Data.SQLite.SQLiteConnection = OpenVault()
-        Dim cmd As Data.SQLite.SQLiteCommand = con.CreateCommand
-        ' EditEntry's UPDATE matches on the site, so a site is kept once.
-        cmd.CommandText = "SELECT COUNT(*) FROM entries WHERE entry = @entry"
-        cmd.Parameters.AddWithValue("@entry", AppAdd.Text)
-        If cmd.ExecuteScalar() > 0 Then
-            MessageBox.Show(AppAdd.Text & " is already in the vault.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        Else
-            cmd.CommandText = "INSERT INTO entries (entry, user, pass) VALUES (@entry, @user, @pass)"
-            cmd.Parameters.AddWithValue("@user", UserAdd.Text)
-            cmd.Parameters.AddWithValue("@pass", Encrypt(PassAdd.Text, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize))
-            cmd.ExecuteNonQuery()
-            Entries.Items.Add(New ListViewItem(New String() {AppAdd.Text, UserAdd.Text, PassAdd.Text}))
-        End If
-        cmd.Dispose()
-        con.Close()
+        Using con As Data.SQLite.SQLiteConnection = OpenVault(), cmd As Data.SQLite.SQLiteCommand = con.CreateCommand
+            ' EditEntry's UPDATE matches on the site, so a site is kept once.
+            cmd.CommandText = "SELECT COUNT(*) FROM entries WHERE entry = @entry"
+            cmd.Parameters.AddWithValue("@entry", AppAdd.Text)
+            If cmd.ExecuteScalar() > 0 Then
+                MessageBox.Show(AppAdd.Text & " is already in the vault.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Else
+                cmd.CommandText = "INSERT INTO entries (entry, user, pass) VALUES (@entry, @user, @pass)"
+                cmd.Parameters.AddWithValue("@user", UserAdd.Text)
+                cmd.Parameters.AddWithValue("@pass", Encrypt(PassAdd.Text, passPhrase, saltValue, hashAlgorithm, passwordIterations, initVector, keySize))
+                cmd.ExecuteNonQuery()
+                Entries.Items.Add(New ListViewItem(New String() {AppAdd.Text, UserAdd.Text, PassAdd.Text}))
+            End If
+        End Using
     End Sub
 
     Private Sub EditButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditButton.Click
